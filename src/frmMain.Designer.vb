@@ -267,6 +267,7 @@ Partial Class frmMain
         Me.grdChannels.AllowUserToAddRows = False
         Me.grdChannels.AllowUserToDeleteRows = False
         Me.grdChannels.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.grdChannels.DefaultCellStyle.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.grdChannels.Location = New System.Drawing.Point(12, 106)
         Me.grdChannels.Name = "grdChannels"
         Me.grdChannels.ReadOnly = True

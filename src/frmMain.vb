@@ -357,6 +357,7 @@ Public Class frmMain
                     grdChannels.Rows(row).Cells(col).Value = Format(Value, "0.0")
                     grdChannels.Rows(row).Cells(col).Style.BackColor = Color.Yellow
                 Next
+                grdChannels.Refresh()
 
             Catch ex As Exception
                 tenDebug("Exception in PacketReceived")

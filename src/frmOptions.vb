@@ -13,14 +13,14 @@ Public Class frmOptions
 
     Private Sub btnSavePort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSavePort.Click
         Try
-            ' Non-numeric text fails the conversion to Integer; the catch then stores 3741.
+            ' Non-numeric text fails the conversion to Integer; the catch then stores the default 3742.
             My.Settings.UdpPort = txtUdpPort.Text
             My.Settings.Save()
         Catch ex As Exception
-            My.Settings.UdpPort = 3741
+            My.Settings.UdpPort = 3742
             My.Settings.Save()
             Beep()
-            txtUdpPort.Text = "3741"
+            txtUdpPort.Text = "3742"
         End Try
         ' Runs on both paths, because the port is only used after a restart.
         Me.Hide()
