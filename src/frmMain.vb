@@ -359,6 +359,8 @@ Public Class frmMain
                 Next
                 grdChannels.Refresh()
 
+            Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+                tenLog("Invalid tenLannovioServer Packet. # Items=" & fields.Length.ToString)
             Catch ex As Exception
                 tenDebug("Exception in PacketReceived")
                 tenDebug("  ex: " & ex.Message)

@@ -120,6 +120,13 @@ Public Class frmMainTests
         Assert.EndsWith("Invalid tenLannovioServer Packet. # Items=1", LastLog())
         Assert.Equal(Before, TotalPackets)
         Assert.Equal("", Form.txtDroppedPackets.Text)
+
+        ' a non-numeric sequence or value drops that packet only
+        Send("tenLannovioServerV2,x,0,3,3,0,0,3,1,0,0",
+             "tenLannovioServerV2,4,0,3,3,0,0,3,abc,0,0",
+             "tenLannovioServerV2,5,0,3,3,0,0,3,2,0,0")
+        Assert.Equal(3, Form.lstLog.Items.Cast(Of String)().Count(Function(Line) Line.EndsWith("# Items=11")))
+        Assert.Equal("2.0", Cell(3).Value)
     End Sub
 
     <Fact>
