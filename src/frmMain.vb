@@ -269,10 +269,8 @@ Public Class frmMain
     ' Process packet
     '----------------------------------------------------------------------------------------
     Private Sub ProcessPacket(ByVal s As String)
-        Dim CtrValue As Double = 0.001
         Dim Value As Double
         Dim FromChannel As Integer
-        Dim ToChannel As Integer
         Dim row As Integer
         Dim col As Integer
         Dim fields() As String
@@ -282,7 +280,7 @@ Public Class frmMain
         'fields(0) = PacketId (tenLannovioServerV2)
         'fields(1) = Sequence Number (Long Integer)
         'fields(2) = Sender's channel Mask (base 16)
-        'fields(3) = First Channle Number
+        'fields(3) = First Channel Number
         'fields(4) = Last Channel Number
 
         Dim FirstChannel As Integer = -1
@@ -350,7 +348,7 @@ Public Class frmMain
                 ' walk through array and plot new values
                 Dim Nchan = CInt(fields(4)) - CInt(fields(3)) + 1
                 For i As Integer = 0 To Nchan - 1
-                    Value = fields(CInt(8 + i * 4))
+                    Value = fields(8 + i * 4)
                     FromChannel = CInt(fields(3)) + i
                     row = (FromChannel) \ 10
                     col = FromChannel Mod 10
