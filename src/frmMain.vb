@@ -270,7 +270,7 @@ Public Class frmMain
     '----------------------------------------------------------------------------------------
     Private Sub ProcessPacket(ByVal s As String)
         Dim Value As Double
-        Dim FromChannel As Integer
+        Dim Channel As Integer
         Dim row As Integer
         Dim col As Integer
         Dim fields() As String
@@ -346,12 +346,12 @@ Public Class frmMain
                 grdChannels.Rows(0).Cells(0).Style.BackColor = Color.Gray
 
                 ' walk through array and plot new values
-                Dim Nchan = CInt(fields(4)) - CInt(fields(3)) + 1
+                Dim Nchan = LastChannel - FirstChannel + 1
                 For i As Integer = 0 To Nchan - 1
                     Value = fields(8 + i * 4)
-                    FromChannel = CInt(fields(3)) + i
-                    row = (FromChannel) \ 10
-                    col = FromChannel Mod 10
+                    Channel = FirstChannel + i
+                    row = Channel \ 10
+                    col = Channel Mod 10
                     grdChannels.Rows(row).Cells(col).Value = Format(Value, "0.0")
                     grdChannels.Rows(row).Cells(col).Style.BackColor = Color.Yellow
                 Next
