@@ -160,7 +160,7 @@ Public Class frmMain
         Dim IpAddresses() As String = Nothing
 
         For Each ipAddress In thisHost.AddressList
-            If ipAddress.AddressFamily.ToString.Trim = "InterNetwork" Then
+            If ipAddress.AddressFamily = Net.Sockets.AddressFamily.InterNetwork Then
                 ReDim Preserve IpAddresses(numIpAddresses)
                 IpAddresses(numIpAddresses) = ipAddress.ToString
                 numIpAddresses += 1
